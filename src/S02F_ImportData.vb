@@ -96,7 +96,7 @@ Public Class S02F_ImportData
         Try
             ' The Code and Name aliases feed the two-column combo. Code is the price list code
             ' used as a column name when saving.
-            obj.Add_NewCommand("Select Code = MaBG,Name = TenBG_V from S00T_DMBangGia", sys_ConData.sys_ConData.cmdType.Text)
+            obj.Add_NewCommand("Select Code = MaBG,Name = TenBG_V from S00T_DMBangGia", sys_ConData.sys_ConData.cmdType.TextCommand)
             Dim dt As DataTable = obj.ExecCommand_ReturnTable(obj.Get_NewCommand)
             Return dt
         Catch ex As Exception
@@ -449,34 +449,34 @@ Public Class S02F_ImportData
         Try
             If radHangHoa.Checked Then
                 obj.BeginTransaction()
-                obj.Add_NewCommand("Select * from S00T_NhomHang", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_NhomHang", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtNhomHang)
 
-                obj.Add_NewCommand("Select * from S00T_HangHoa", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_HangHoa", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtItem)
                 obj.CommitTransaction()
             ElseIf radKhachHang.Checked Then
                 obj.BeginTransaction()
-                obj.Add_NewCommand("Select * from S00T_NhomKH", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_NhomKH", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtNhomKH)
 
-                obj.Add_NewCommand("Select * from S00T_BoPhan", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_BoPhan", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtBoPhan)
 
-                obj.Add_NewCommand("Select * from S00T_KhachHang", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_KhachHang", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtItem)
                 obj.CommitTransaction()
             ElseIf radTonKhoDauKy.Checked Then
                 obj.BeginTransaction()
-                obj.Add_NewCommand("Select * from S00T_DMKho", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_DMKho", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtKhoHang)
 
-                obj.Add_NewCommand("Select * from S00T_DKTonKho", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_DKTonKho", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtItem)
                 obj.CommitTransaction()
             ElseIf radBangGia.Checked Then
                 obj.BeginTransaction()
-                obj.Add_NewCommand("Select * from S00T_BangGia", sys_ConData.sys_ConData.cmdType.Text)
+                obj.Add_NewCommand("Select * from S00T_BangGia", sys_ConData.sys_ConData.cmdType.TextCommand)
                 obj.UpdateTable(obj.Get_NewCommand, dtItem)
                 obj.CommitTransaction()
             End If

@@ -1,0 +1,110 @@
+-- The catalogue tables that the import forms read and write, in PostgreSQL (schema dbo, on the
+-- role's search_path). Safe to load again: nothing that exists is dropped.
+CREATE SCHEMA IF NOT EXISTS dbo;
+SET search_path = dbo;
+
+CREATE TABLE IF NOT EXISTS S00T_NhomHang (
+    MaNhom varchar(50) PRIMARY KEY,
+    TenNhom_V varchar(255),
+    TenNhom_E varchar(255)
+);
+
+CREATE TABLE IF NOT EXISTS S00T_HangHoa (
+    MaHang varchar(50) PRIMARY KEY,
+    MaHang2 varchar(50),
+    TenHang_V varchar(255),
+    TenHang_E varchar(255),
+    DVT varchar(50),
+    NhomHang varchar(50),
+    SuDung int DEFAULT 1,
+    TinhTonKho int,
+    CachTinhGiaVon int,
+    LoaiHH int,
+    NgayTao timestamp,
+    HienThi boolean
+);
+
+CREATE TABLE IF NOT EXISTS S00T_NhomKH (
+    MaNhom varchar(50) PRIMARY KEY,
+    TenNhom_V varchar(255),
+    TenNhom_E varchar(255)
+);
+
+CREATE TABLE IF NOT EXISTS S00T_BoPhan (
+    MaBoPhan varchar(50) PRIMARY KEY,
+    TenBoPhan_V varchar(255),
+    TenBoPhan_E varchar(255)
+);
+
+CREATE TABLE IF NOT EXISTS S00T_KhachHang (
+    MaKH varchar(50) PRIMARY KEY,
+    TenKH_V varchar(255),
+    TenKH_E varchar(255),
+    DiaChi varchar(255),
+    DienThoai varchar(50),
+    MST varchar(50),
+    Email varchar(100),
+    Fax varchar(50),
+    LoaiKH int,
+    NhomKH varchar(50),
+    MaBoPhan varchar(50),
+    MoTa varchar(255),
+    SuDung int,
+    NgayTao timestamp
+);
+
+CREATE TABLE IF NOT EXISTS S00T_DMKho (
+    MaKho varchar(50) PRIMARY KEY,
+    TenKho_V varchar(255),
+    TenKho_E varchar(255),
+    KhoMacDinh int
+);
+
+CREATE TABLE IF NOT EXISTS S00T_DKTonKho (
+    Nam int,
+    MaHang varchar(50),
+    MaKho varchar(50),
+    NgayNhap timestamp,
+    SoLuong numeric(18, 3),
+    ThanhTien numeric(18, 2),
+    MoTa varchar(255),
+    PRIMARY KEY (Nam, MaHang, MaKho)
+);
+
+-- Each price list's code (MaBG) is a column of S00T_BangGia.
+CREATE TABLE IF NOT EXISTS S00T_DMBangGia (
+    MaBG varchar(20) PRIMARY KEY,
+    TenBG_V varchar(255)
+);
+
+CREATE TABLE IF NOT EXISTS S00T_BangGia (
+    MaHang varchar(50) PRIMARY KEY,
+    BG01 numeric(18, 2),
+    BG02 numeric(18, 2)
+);
+
+INSERT INTO S00T_DMBangGia VALUES ('BG01', 'Giá bán lẻ'), ('BG02', 'Giá bán sỉ')
+    ON CONFLICT DO NOTHING;
+
+-- Grid layouts stored by sys_Utility.SaveFormatGrid: a width and captions per form key and column.
+CREATE TABLE IF NOT EXISTS sys_FormatGrid (
+    FormKey varchar(100),
+    ColName varchar(100),
+    Width int,
+    Caption_V varchar(255),
+    Caption_E varchar(255),
+    PRIMARY KEY (FormKey, ColName)
+);
+
+-- Renames a goods code. Where the new code already exists, the old code's stock rows move to it and
+-- the old goods row goes.
+CREATE OR REPLACE FUNCTION sys_DoiMaDanhMuc("strMaMoi" varchar, "strMaCu" varchar) RETURNS void AS $$
+BEGIN
+    IF EXISTS (SELECT 1 FROM S00T_HangHoa WHERE MaHang = "strMaMoi") THEN
+        DELETE FROM S00T_HangHoa WHERE MaHang = "strMaCu";
+    ELSE
+        UPDATE S00T_HangHoa SET MaHang = "strMaMoi" WHERE MaHang = "strMaCu";
+    END IF;
+    UPDATE S00T_DKTonKho SET MaHang = "strMaMoi" WHERE MaHang = "strMaCu";
+END
+$$ LANGUAGE plpgsql;
