@@ -1,11 +1,11 @@
 #!/usr/bin/env bash
-# Installs what the build, the example and the tests need (Mono, Xvfb, PostgreSQL, python3-xlwt),
+# Installs what the build, the example and the tests need (Mono, Xvfb, xdotool, PostgreSQL, python3-xlwt),
 # starts PostgreSQL, creates the role and database that example/App.config names, and loads
 # src/schema.sql. Safe to run twice.
 set -euo pipefail
 cd "$(dirname "$0")"
 missing=""
-for p in mono-complete xvfb postgresql python3-xlwt; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
+for p in mono-complete xvfb xdotool postgresql python3-xlwt; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
 if [ -n "$missing" ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
@@ -18,4 +18,4 @@ psql_admin() { runuser -u postgres -- psql -v ON_ERROR_STOP=1 -qtAc "$1"; }
 [ "$(psql_admin "SELECT 1 FROM pg_roles WHERE rolname = '$user'")" = 1 ] || psql_admin "CREATE ROLE $user LOGIN PASSWORD '$pass'"
 [ "$(psql_admin "SELECT 1 FROM pg_database WHERE datname = '$db'")" = 1 ] || psql_admin "CREATE DATABASE $db OWNER $user"
 psql_admin "ALTER ROLE $user SET search_path = dbo, public"
-PGPASSWORD=$pass psql -h localhost -U "$user" -d "$db" -v ON_ERROR_STOP=1 -q -f src/schema.sql
+PGOPTIONS="-c client_min_messages=warning" PGPASSWORD=$pass psql -h localhost -U "$user" -d "$db" -v ON_ERROR_STOP=1 -q -f src/schema.sql
