@@ -59,6 +59,10 @@ Public Class S02F_ImportBangGia
         End Try
     End Sub
 
+    Private Sub btnThoat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThoat.Click
+        Me.Close()
+    End Sub
+
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Try
             Dim objEx As New sys_ExportExcel.sys_ExportExcel

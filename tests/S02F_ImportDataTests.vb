@@ -142,7 +142,7 @@ Public Class S02F_ImportDataTests
         Dim view As DataGridView = Grid
         view.Columns(Grid.Cols("TenHang_V").Index - 1).Width = 150
         view.Columns(Grid.Cols("MaHang2").Index - 1).Width = 5
-        Keyboard("key ctrl+alt+g")
+        UserInput("key ctrl+alt+g")
         Assert.Equal(150, Query("select Width from sys_FormatGrid where FormKey = 'S02F_ImportData.radHangHoa' and ColName = 'tenhang_v'").Rows(0)(0))
         Choose("radKhachHang")
         Choose("radHangHoa")

@@ -63,15 +63,19 @@ Public MustInherit Class FormTest(Of T As {Form, New})
         Return Run(AddressOf CType(button, Button).PerformClick, reply)
     End Function
 
-    ' Keys typed on the keyboard into the form's focused control, as xdotool words them:
-    ' "key ctrl+alt+g", "type HH09".
-    Protected Sub Keyboard(keys As String)
+    ' What the user does with the keyboard or the mouse on the form, as xdotool words it:
+    ' "key ctrl+alt+g", "type HH09", "mousemove 10 20 click 1".
+    Protected Sub UserInput(keys As String)
         Diagnostics.Process.Start("xdotool", "windowfocus --sync " & Form.Handle.ToInt64()).WaitForExit()
         Diagnostics.Process.Start("xdotool", keys).WaitForExit()
-        For i = 1 To 10
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Next
+        ' The application's own message loop, for a moment, so that keys reach the controls as
+        ' they do when the program runs.
+        Dim loopFor As New ApplicationContext
+        Using ending As New Timer With {.Interval = 200}
+            AddHandler ending.Tick, Sub() loopFor.ExitThread()
+            ending.Start()
+            Application.Run(loopFor)
+        End Using
     End Sub
 
     ' A private field of the runtime's dialogs, declared on the type or a base type.
