@@ -76,6 +76,7 @@ Public Class S02F_ImportDataTests
         Dim messages = Click(Find(Of Button)("btnImportDuLieu"))
         Assert.Contains("chưa chọn sheet", Assert.Single(messages))
         Assert.Contains("chưa chọn vùng", Assert.Single(Import("HangHoa", "")))
+        Assert.StartsWith("Lỗi", Assert.Single(Import("HangHoa", "L")))
         Choose("radBangGia")
         Assert.Contains("chưa chọn bảng giá", Assert.Single(Import("BangGia", "D5")))
         Assert.Equal(0, Shown.Rows.Count)
@@ -96,6 +97,16 @@ Public Class S02F_ImportDataTests
         Click(Find(Of Button)("btnSave"))
         Assert.Equal(3L, Query("select count(*) from S00T_HangHoa").Rows(0)(0))
         Assert.Equal(3L, Query("select count(*) from S00T_NhomHang").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub SaveGoods_WritesNothing_WhenOneRowFails()
+        Open()
+        Import("HangHoa", "L7")
+        Shown.Rows(1)("MaHang") = New String("X"c, 60)
+        Assert.StartsWith("Lỗi", Assert.Single(Click(Find(Of Button)("btnSave"))))
+        Assert.Equal(0L, Query("select count(*) from S00T_NhomHang").Rows(0)(0))
+        Assert.Equal(0L, Query("select count(*) from S00T_HangHoa").Rows(0)(0))
     End Sub
 
     <Fact>

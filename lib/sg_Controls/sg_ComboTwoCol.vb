@@ -1,9 +1,7 @@
 ' The maker's two-column combo: a label, a list of codes (column Code of aaDataSource) and the
-' chosen row's name (column Name) beside it. Enter moves on to the next control when
-' aaAcceptNextControl is set.
+' chosen row's name (column Name) beside it.
 Public Class sg_ComboTwoCol
-    Inherits UserControl
-    Private ReadOnly lbl As New Label With {.Dock = DockStyle.Left, .TextAlign = ContentAlignment.MiddleLeft}
+    Inherits sg_LabelBox
     Private WithEvents cbo As New ComboBox With {.Dock = DockStyle.Left, .DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = "Code", .ValueMember = "Code"}
     Private ReadOnly txtName As New TextBox With {.Dock = DockStyle.Fill, .ReadOnly = True}
 
@@ -11,8 +9,6 @@ Public Class sg_ComboTwoCol
         Controls.AddRange(New Control() {txtName, cbo, lbl})
     End Sub
 
-    Public Property aaAcceptNextControl As Boolean
-    Public Property aaBorderLine As Boolean
     Public Property aaField3 As String
     Public Property aaField4 As String
     Public Property aaField5 As String
@@ -47,30 +43,6 @@ Public Class sg_ComboTwoCol
             txtName.Text = value
         End Set
     End Property
-    Public Property aaLabel As String
-        Get
-            Return lbl.Text
-        End Get
-        Set(value As String)
-            lbl.Text = value
-        End Set
-    End Property
-    Public Property aaLabelWidth As Integer
-        Get
-            Return lbl.Width
-        End Get
-        Set(value As Integer)
-            lbl.Width = value
-        End Set
-    End Property
-    Public Property aaForeColorLabel As Color
-        Get
-            Return lbl.ForeColor
-        End Get
-        Set(value As Color)
-            lbl.ForeColor = value
-        End Set
-    End Property
     Public Property aaCodeWidth As Integer
         Get
             Return cbo.Width
@@ -102,6 +74,6 @@ Public Class sg_ComboTwoCol
     End Sub
 
     Private Sub cbo_KeyDown(sender As Object, e As KeyEventArgs) Handles cbo.KeyDown
-        If aaAcceptNextControl AndAlso e.KeyCode = Keys.Enter Then FindForm()?.SelectNextControl(Me, True, True, True, True)
+        AcceptNext(e)
     End Sub
 End Class

@@ -1,17 +1,13 @@
-' The maker's text box: a label and a box side by side. Enter moves on to the next control when
-' aaAcceptNextControl is set.
+' The maker's text box: a label and a box side by side.
 Public Class sg_TextBox
-    Inherits UserControl
-    Private ReadOnly lbl As New Label With {.Dock = DockStyle.Left, .TextAlign = ContentAlignment.MiddleLeft}
+    Inherits sg_LabelBox
     Private WithEvents txt As New TextBox With {.Dock = DockStyle.Fill}
 
     Public Sub New()
         Controls.AddRange(New Control() {txt, lbl})
     End Sub
 
-    Public Property aaAcceptNextControl As Boolean
     Public Property aaSelectAllFocus As Boolean
-    Public Property aaBorderLine As Boolean
     Public Property aaCustomFormat As String
     Public Property aaDecimalPoint As Boolean
     Public Property aaFormatThousands As Boolean
@@ -34,36 +30,12 @@ Public Class sg_TextBox
             txt.ReadOnly = value
         End Set
     End Property
-    Public Property aaLabel As String
-        Get
-            Return lbl.Text
-        End Get
-        Set(value As String)
-            lbl.Text = value
-        End Set
-    End Property
-    Public Property aaLabelWidth As Integer
-        Get
-            Return lbl.Width
-        End Get
-        Set(value As Integer)
-            lbl.Width = value
-        End Set
-    End Property
     Public Property aaLabelSize As Single
         Get
             Return lbl.Font.Size
         End Get
         Set(value As Single)
             lbl.Font = New Font(lbl.Font.FontFamily, value)
-        End Set
-    End Property
-    Public Property aaForeColorLabel As Color
-        Get
-            Return lbl.ForeColor
-        End Get
-        Set(value As Color)
-            lbl.ForeColor = value
         End Set
     End Property
     Public Property aaFontText As Font
@@ -104,9 +76,6 @@ Public Class sg_TextBox
     End Sub
 
     Private Sub txt_KeyDown(sender As Object, e As KeyEventArgs) Handles txt.KeyDown
-        If aaAcceptNextControl AndAlso e.KeyCode = Keys.Enter Then
-            e.SuppressKeyPress = True
-            FindForm()?.SelectNextControl(Me, True, True, True, True)
-        End If
+        AcceptNext(e)
     End Sub
 End Class
