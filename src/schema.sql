@@ -16,7 +16,7 @@ CREATE TABLE IF NOT EXISTS S00T_HangHoa (
     TenHang_E varchar(255),
     DVT varchar(50),
     NhomHang varchar(50),
-    SuDung int DEFAULT 1,
+    SuDung int,
     TinhTonKho int,
     CachTinhGiaVon int,
     LoaiHH int,
