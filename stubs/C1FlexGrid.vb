@@ -17,7 +17,6 @@ Namespace C1.Win.C1FlexGrid
 
     Public Class C1FlexGrid
         Inherits DataGridView
-        Private ReadOnly styleList As New CellStyleCollection
 
         Public Sub New()
             AllowUserToAddRows = False
@@ -60,11 +59,7 @@ Namespace C1.Win.C1FlexGrid
 
         Public Shadows ReadOnly Property Rows As New RowCollection(Me)
         Public ReadOnly Property Cols As New ColumnCollection(Me)
-        Public ReadOnly Property Styles As CellStyleCollection
-            Get
-                Return styleList
-            End Get
-        End Property
+        Public ReadOnly Property Styles As New CellStyleCollection
 
         ' The value of column col in grid row row of the bound table.
         Default Public Overloads Property Item(ByVal row As Integer, ByVal col As String) As Object
