@@ -1,5 +1,5 @@
 ' Drives the forms as a user does, against the test database: opens a form as the example does,
-' finds its controls by name, presses keys, and answers the message boxes and file dialogs that an
+' finds its controls by name, types and clicks through xdotool, and answers the message boxes and file dialogs that an
 ' action opens.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -8,7 +8,7 @@ Public MustInherit Class FormTest(Of T As {Form, New})
     Protected ReadOnly Workbook As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../data/import.xls"))
     Protected Form As T
 
-    ' Each test starts from empty tables (the seeded price lists stay) and an open form.
+    ' Each test starts from empty tables (the seeded price lists stay); Open shows the form.
     Protected Sub New()
         Exec("truncate S00T_HangHoa, S00T_NhomHang, S00T_KhachHang, S00T_NhomKH, S00T_BoPhan, S00T_DMKho, S00T_DKTonKho, S00T_BangGia, sys_FormatGrid")
     End Sub
