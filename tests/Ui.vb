@@ -1,6 +1,6 @@
 ' Drives the forms as a user does, against the test database: opens a form as the example does,
-' finds its controls by name, types and clicks through xdotool, and answers the message boxes and file dialogs that an
-' action opens.
+' finds its controls by name, types and clicks through xdotool, and answers the message boxes and
+' file dialogs that an action opens.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public MustInherit Class FormTest(Of T As {Form, New})
