@@ -96,12 +96,18 @@ CREATE TABLE IF NOT EXISTS sys_FormatGrid (
     PRIMARY KEY (FormKey, ColName)
 );
 
--- Renames a goods code. Where the new code already exists, the old code's stock rows move to it and
--- the old goods row goes.
+-- Renames a goods code. Where the new code already exists (a merge), the old goods row goes, and an old
+-- stock row whose year and warehouse the new code already holds is added into that row (quantity and
+-- amount) and deleted. The old code's other stock rows move to the new code.
 CREATE OR REPLACE FUNCTION sys_DoiMaDanhMuc("strMaMoi" varchar, "strMaCu" varchar) RETURNS void AS $$
 BEGIN
     IF EXISTS (SELECT 1 FROM S00T_HangHoa WHERE MaHang = "strMaMoi") THEN
         DELETE FROM S00T_HangHoa WHERE MaHang = "strMaCu";
+        UPDATE S00T_DKTonKho t SET SoLuong = t.SoLuong + o.SoLuong, ThanhTien = t.ThanhTien + o.ThanhTien
+            FROM S00T_DKTonKho o
+            WHERE t.MaHang = "strMaMoi" AND o.MaHang = "strMaCu" AND o.Nam = t.Nam AND o.MaKho = t.MaKho;
+        DELETE FROM S00T_DKTonKho o WHERE o.MaHang = "strMaCu" AND EXISTS (SELECT 1 FROM S00T_DKTonKho t
+            WHERE t.MaHang = "strMaMoi" AND t.Nam = o.Nam AND t.MaKho = o.MaKho);
     ELSE
         UPDATE S00T_HangHoa SET MaHang = "strMaMoi" WHERE MaHang = "strMaCu";
     END IF;

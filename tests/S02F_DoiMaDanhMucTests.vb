@@ -3,7 +3,7 @@ Public Class S02F_DoiMaDanhMucTests
 
     Public Sub New()
         Exec("insert into S00T_HangHoa (MaHang, TenHang_V, SuDung) values ('HH01', 'Hàng một', 1), ('HH02', 'Hàng hai', 1), ('HH04', 'Hàng bốn', 1), ('HH03', 'Hàng ba', 0)")
-        Exec("insert into S00T_DKTonKho (Nam, MaHang, MaKho, SoLuong) values (2026, 'HH01', 'K1', 10), (2026, 'HH02', 'K1', 5), (2026, 'HH04', 'K2', 7)")
+        Exec("insert into S00T_DKTonKho (Nam, MaHang, MaKho, SoLuong, ThanhTien) values (2026, 'HH01', 'K1', 10, 100), (2026, 'HH02', 'K1', 5, 50), (2026, 'HH04', 'K1', 3, 30), (2026, 'HH04', 'K2', 7, 70)")
         Open()
     End Sub
 
@@ -21,7 +21,7 @@ Public Class S02F_DoiMaDanhMucTests
         Return Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)).ToArray()
     End Function
 
-    ' Grid rows 1 to 3 hold HH01, HH02 and HH04: HH01 gets a new code, HH02 joins HH04.
+    ' Grid rows 1 to 3 hold HH01, HH02 and HH04: HH01 gets a new code, HH02 joins HH04, which is also stocked in K1.
     Private Sub RenameAndMerge()
         Grid(1, "MaMoi") = "HH05"
         Grid(2, "MaMoi") = "HH04"
@@ -74,7 +74,7 @@ Public Class S02F_DoiMaDanhMucTests
         Assert.Equal(2, messages.Count)
         Assert.Contains("thành công", messages(1))
         Assert.Equal({"HH03", "HH04", "HH05"}, Rows("select MaHang from S00T_HangHoa order by MaHang"))
-        Assert.Equal({"HH04:K1:5.000", "HH04:K2:7.000", "HH05:K1:10.000"}, Rows("select MaHang, MaKho, SoLuong from S00T_DKTonKho order by MaHang, MaKho"))
+        Assert.Equal({"HH04:K1:8.000:80.00", "HH04:K2:7.000:70.00", "HH05:K1:10.000:100.00"}, Rows("select MaHang, MaKho, SoLuong, ThanhTien from S00T_DKTonKho order by MaHang, MaKho"))
     End Sub
 
     <Fact>
@@ -91,7 +91,7 @@ Public Class S02F_DoiMaDanhMucTests
         Grid(2, "MaMoi") = New String("X"c, 60)
         Assert.ThrowsAny(Of Exception)(Sub() Click(Find(Of Button)("btnF4")))
         Assert.Equal({"HH01", "HH02", "HH03", "HH04"}, Rows("select MaHang from S00T_HangHoa order by MaHang"))
-        Assert.Equal({"HH01", "HH02", "HH04"}, Rows("select MaHang from S00T_DKTonKho order by MaHang"))
+        Assert.Equal({"HH01", "HH02", "HH04", "HH04"}, Rows("select MaHang from S00T_DKTonKho order by MaHang"))
     End Sub
 
     <Fact>
