@@ -133,6 +133,14 @@ Public Class S02F_DoiMaDanhMuc
     End Sub
     Private Sub btnF4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnF4.Click
         Try
+            ' The customer and table lists are saved by their own routines.
+            If radKhachHang.Checked Then
+                KiemTraDanhMucKhachHang()
+                Exit Sub
+            ElseIf radBan.Checked Then
+                KiemTraDanhMucBan()
+                Exit Sub
+            End If
             ' The check runs first so that the DoiMa flags match the codes as typed right now. If
             ' no row is flagged, nothing is written.
             btnKiemTra_Click(Nothing, Nothing)
@@ -179,7 +187,7 @@ Public Class S02F_DoiMaDanhMuc
                 ' rows. Example: row A (MaHang X, MaMoi X) and row B (MaHang Y, MaMoi X) give two
                 ' rows for MaMoi = 'X', so "X," is reported once, from row B.
                 If dtData.Rows(i).Item("MaMoi") = dtData.Rows(i).Item("MaHang") Then Continue For
-                rows = dtData.Select("MaMoi = '" & dtData.Rows(i).Item("MaMoi") & "'")
+                rows = dtData.Select("MaMoi = '" & Replace(dtData.Rows(i).Item("MaMoi"), "'", "''") & "'")
                 If rows.Length > 1 Then str += (dtData.Rows(i).Item("MaMoi") + ",")
             Next
             ' A duplicate stops the run before the transaction opens, so nothing has been written
@@ -302,7 +310,7 @@ Public Class S02F_DoiMaDanhMuc
 
             For i = 0 To dtData.Rows.Count - 1
                 If dtData.Rows(i).Item("MaMoi") = dtData.Rows(i).Item("MaKH") Then Continue For
-                rows = dtData.Select("MaMoi = '" & dtData.Rows(i).Item("MaMoi") & "'")
+                rows = dtData.Select("MaMoi = '" & Replace(dtData.Rows(i).Item("MaMoi"), "'", "''") & "'")
                 If rows.Length > 1 Then str += (dtData.Rows(i).Item("MaMoi") + ",")
             Next
             If str <> "" Then
@@ -360,6 +368,11 @@ Public Class S02F_DoiMaDanhMuc
                 obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
                 obj.ExecCommand_NoReturn(obj.Get_NewCommand())
 
+                obj.Add_NewCommand("Update S04T_HOADONBAN_INFO set MaKH = @MaMoi where MaKH = @MaCu")
+                obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
+                obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
+                obj.ExecCommand_NoReturn(obj.Get_NewCommand())
+
                 obj.Add_NewCommand("Update S04T_PhieuTraHangKH_INFO_tmp set MaNVLap = @MaMoi where MaNVLap = @MaCu")
                 obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
                 obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
@@ -395,6 +408,11 @@ Public Class S02F_DoiMaDanhMuc
                 obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
                 obj.ExecCommand_NoReturn(obj.Get_NewCommand())
                 obj.Add_NewCommand("Update S04T_PhieuTraHangKH_INFO set MaNVKD = @MaMoi where MaNVKD = @MaCu")
+                obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
+                obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
+                obj.ExecCommand_NoReturn(obj.Get_NewCommand())
+
+                obj.Add_NewCommand("Update S04T_PhieuTraHangKH_INFO set MaKH = @MaMoi where MaKH = @MaCu")
                 obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
                 obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaKH"))
                 obj.ExecCommand_NoReturn(obj.Get_NewCommand())
@@ -491,42 +509,44 @@ Public Class S02F_DoiMaDanhMuc
 
         Dim csTmp As CellStyle
         Dim chie As Integer = -1
+        ' Each list compares the new code with its own code column; only the goods list has DoiMa.
+        Dim colMa As String = "MaHang"
+        If radKhachHang.Checked Then colMa = "MaKH"
+        If radBan.Checked Then colMa = "MaBan"
 
         For i As Integer = g.Rows.Fixed To g.Rows.Count - 1
-            ' This compares against MaHang, so the check and the F4 save work on the goods columns
-            ' only.
-            If g(i, "MaMoi") <> g(i, "MaHang") Then
+            If g(i, "MaMoi") <> g(i, colMa) Then
                 g.SetCellStyle(i, g.Cols("MaMoi").Index, stntmp)
-                g.SetCellStyle(i, g.Cols("MaHang").Index, stntmp)
+                g.SetCellStyle(i, g.Cols(colMa).Index, stntmp)
                 ' Writing DoiMa through the bound grid puts the flag into dtData. btnF4_Click
                 ' counts those flags.
-                g(i, "DoiMa") = True
+                If dtData.Columns.Contains("DoiMa") Then g(i, "DoiMa") = True
 
             Else
                 ' Rows whose code is unchanged take the style of another cell in the same row.
                 ' This clears any orange or red left by an earlier check.
                 csTmp = g.GetCellStyle(i, 6)
                 g.SetCellStyle(i, g.Cols("MaMoi").Index, csTmp)
-                g.SetCellStyle(i, g.Cols("MaHang").Index, csTmp)
-                g(i, "DoiMa") = False
+                g.SetCellStyle(i, g.Cols(colMa).Index, csTmp)
+                If dtData.Columns.Contains("DoiMa") Then g(i, "DoiMa") = False
             End If
 
             'change value of cells which existed in more than one row. color red.
             Dim rows() As DataRow
             ' Select also returns row i itself, so more than one match means another row shares
-            ' this new code. Each member of a group repaints the whole group after its own orange
-            ' or plain step, so red always ends up on top.
-            rows = dtData.Select("MaMoi = '" & g(i, "MaMoi") & "'")
+            ' this new code, even one that the search hides. Each member of a group repaints the
+            ' group's shown rows after its own orange or plain step, so red always ends up on top.
+            rows = dtData.Select("MaMoi = '" & Replace(g(i, "MaMoi"), "'", "''") & "'")
             If rows.Length > 1 Then
-                For x As Integer = 0 To rows.Length - 1
+                For x As Integer = g.Rows.Fixed To g.Rows.Count - 1
 
-                    chie = dtData.Rows.IndexOf(rows(x))
+                    ' Grid rows follow the view, which the search filters and a sort reorders, so
+                    ' the group's rows are found in the grid itself.
+                    If g(x, "MaMoi") <> g(i, "MaMoi") Then Continue For
+                    chie = x
 
-                    ' The +1 turns a DataTable row index into a grid row index across the single
-                    ' header row. The mapping only holds while grid rows follow dtData.Rows in the
-                    ' same order.
-                    g.SetCellStyle(chie + 1, g.Cols("MaMoi").Index, stntmp1)
-                    g.SetCellStyle(chie + 1, g.Cols("MaHang").Index, stntmp1)
+                    g.SetCellStyle(chie, g.Cols("MaMoi").Index, stntmp1)
+                    g.SetCellStyle(chie, g.Cols(colMa).Index, stntmp1)
 
                 Next
             End If

@@ -367,10 +367,11 @@ Public Class S02F_ImportData
                         r("Fax") = dtTam.Rows(n)("Fax").ToString
                         ' LoaiKH is a bit mask built from three sheet flags: NhanVien adds 1,
                         ' NguoiBan adds 2 and NguoiMua adds 4. A row marked as both staff and
-                        ' buyer gives 1 + 4 = 5. A flag only counts when the cell equals 1.
-                        r("LoaiKH") = 0 + IIf(dtTam.Rows(n)("NhanVien") = 1, 1, 0) + _
-                                                IIf(dtTam.Rows(n)("NguoiMua") = 1, 4, 0) + _
-                                                IIf(dtTam.Rows(n)("NguoiBan") = 1, 2, 0)
+                        ' buyer gives 1 + 4 = 5. A flag only counts when the cell equals 1; an empty
+                        ' cell counts as 0.
+                        r("LoaiKH") = 0 + IIf(Val(dtTam.Rows(n)("NhanVien").ToString) = 1, 1, 0) + _
+                                                IIf(Val(dtTam.Rows(n)("NguoiMua").ToString) = 1, 4, 0) + _
+                                                IIf(Val(dtTam.Rows(n)("NguoiBan").ToString) = 1, 2, 0)
                         r("NhomKH") = dtTam.Rows(n)("NhomKH").ToString
                         r("MaBoPhan") = dtTam.Rows(n)("MaBoPhan").ToString
                         r("MoTa") = dtTam.Rows(n)("MoTa").ToString
@@ -398,10 +399,9 @@ Public Class S02F_ImportData
                 Next
 
                 For p = 0 To dtTam.Rows.Count - 1
-                    ' Opening stock rows match on MaHang alone. A product that already has any
-                    ' stock row is skipped, whatever its warehouse or year. A second sheet row for
-                    ' the same product is skipped too.
-                    If dtItem.Select("MaHang = '" & dtTam.Rows(p)("MaHang") & "'").Length = 0 Then
+                    ' Opening stock rows match on year, product and warehouse. A row whose three
+                    ' are already stored, or repeat an earlier sheet row, is skipped.
+                    If dtItem.Select("Nam = '" & dtTam.Rows(p)("Nam") & "' and MaHang = '" & dtTam.Rows(p)("MaHang") & "' and MaKho = '" & dtTam.Rows(p)("MaKho") & "'").Length = 0 Then
                         r = dtItem.NewRow
                         r("Nam") = dtTam.Rows(p)("Nam")
                         r("MaHang") = dtTam.Rows(p)("MaHang")
@@ -421,7 +421,7 @@ Public Class S02F_ImportData
                 Dim rowIndex As Integer = -1
                 Dim arr() As DataRow
                 For k = 0 To dtTam.Rows.Count - 1
-                    arr = dtItem.Select("MaHang = '" + dtTam.Rows(k)("MaHang") + "'")
+                    arr = dtItem.Select("MaHang = '" & dtTam.Rows(k)("MaHang") & "'")
                     ' A price is written only when exactly one price row matches the product.
                     ' Products with no price row get none created.
                     If arr.Length = 1 Then

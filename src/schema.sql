@@ -86,6 +86,41 @@ CREATE TABLE IF NOT EXISTS S00T_BangGia (
 INSERT INTO S00T_DMBangGia VALUES ('BG01', 'Giá bán lẻ'), ('BG02', 'Giá bán sỉ')
     ON CONFLICT DO NOTHING;
 
+-- The table list with its areas, and the document headers that a customer or table rename updates
+-- (only the columns those updates name).
+CREATE TABLE IF NOT EXISTS S00T_KhuVuc (
+    MaKV varchar(50) PRIMARY KEY,
+    TenKV_V varchar(255)
+);
+
+CREATE TABLE IF NOT EXISTS S00T_Ban (
+    MaBan varchar(50),
+    MaKV varchar(50),
+    TenBan_V varchar(255),
+    TenBan_E varchar(255),
+    PRIMARY KEY (MaBan, MaKV)
+);
+
+CREATE TABLE IF NOT EXISTS S04T_HOADONBAN_INFO (
+    ID1 varchar(50) PRIMARY KEY,
+    MaBan varchar(50),
+    MaKV varchar(50),
+    MaKH varchar(50),
+    MaNVLap varchar(50),
+    NVPVu varchar(50),
+    NVChonMon varchar(50),
+    MaNVKD varchar(50)
+);
+CREATE TABLE IF NOT EXISTS S04T_HOADONBAN_INFO_tmp (LIKE S04T_HOADONBAN_INFO INCLUDING ALL);
+CREATE TABLE IF NOT EXISTS S04T_PhieuTraHangKH_INFO (LIKE S04T_HOADONBAN_INFO INCLUDING ALL);
+CREATE TABLE IF NOT EXISTS S04T_PhieuTraHangKH_INFO_tmp (LIKE S04T_HOADONBAN_INFO INCLUDING ALL);
+CREATE TABLE IF NOT EXISTS S04T_DonDatHangBan_INFO (ID1 varchar(50) PRIMARY KEY, MaNVLap varchar(50), MaNVKD varchar(50));
+CREATE TABLE IF NOT EXISTS S03T_DonDatHangMua_INFO (ID1 varchar(50) PRIMARY KEY, MaNVLap varchar(50));
+CREATE TABLE IF NOT EXISTS S03T_HoaDonMua_INFO (LIKE S03T_DonDatHangMua_INFO INCLUDING ALL);
+CREATE TABLE IF NOT EXISTS S03T_PhieuTraHangNCC_INFO (LIKE S03T_DonDatHangMua_INFO INCLUDING ALL);
+CREATE TABLE IF NOT EXISTS S01T_PhieuNXCKho_INFO (ID1 varchar(50) PRIMARY KEY, MaNV varchar(50));
+CREATE TABLE IF NOT EXISTS S05T_ThuChiTien (ID1 varchar(50) PRIMARY KEY, MaNV varchar(50));
+
 -- Grid layouts stored by sys_Utility.SaveFormatGrid: a width and captions per form key and column.
 CREATE TABLE IF NOT EXISTS sys_FormatGrid (
     FormKey varchar(100),

@@ -65,6 +65,30 @@ Public Class S02F_DoiMaDanhMucTests
         Click(Find(Of Button)("btnKiemTra"))
         Assert.Equal(Color.Empty, Cell(1, "MaMoi").Style.BackColor)
         Assert.False(Grid(1, "DoiMa"))
+        ' The search keeps HH02 alone in the grid; it joins HH04, which the filter hides.
+        Find(Of sg_TextBox)("txtSearch").Controls.OfType(Of TextBox).Single().Focus()
+        UserInput("type hai")
+        UserInput("key Return")
+        Grid(1, "MaMoi") = "HH04"
+        Click(Find(Of Button)("btnKiemTra"))
+        Assert.Equal(Color.Red, Cell(1, "MaHang").Style.BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerList_CheckAndF4_RenameTheCustomerInItsDocuments()
+        Exec("insert into S00T_KhachHang (MaKH, TenKH_V) values ('KH01', 'Khách một')")
+        Exec("insert into S04T_HOADONBAN_INFO (ID1, MaKH) values ('HD1', 'KH01')")
+        Exec("insert into S04T_HOADONBAN_INFO_tmp (ID1, MaKH) values ('HD2', 'KH01')")
+        ' The designer hides the list's button; shown, it is chosen as a user would.
+        Dim list = Find(Of RadioButton)("radKhachHang")
+        list.Visible = True
+        list.PerformClick()
+        Grid(1, "MaMoi") = "KH09"
+        Click(Find(Of Button)("btnKiemTra"))
+        Assert.Equal(Color.Orange, Cell(1, "MaKH").Style.BackColor)
+        Assert.Contains("thành công", Click(Find(Of Button)("btnF4")).Last)
+        Assert.Equal({"KH09"}, Rows("select MaKH from S00T_KhachHang"))
+        Assert.Equal({"HD1:KH09", "HD2:KH09"}, Rows("select ID1, MaKH from S04T_HOADONBAN_INFO union all select ID1, MaKH from S04T_HOADONBAN_INFO_tmp order by 1"))
     End Sub
 
     <Fact>

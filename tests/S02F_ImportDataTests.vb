@@ -124,26 +124,27 @@ Public Class S02F_ImportDataTests
     <Fact>
     Public Sub SaveOpeningStock_StoresNewWarehousesAndStockRows()
         Exec("insert into S00T_DMKho values ('K2', 'Kho cũ', 'Store', 1)")
+        Exec("insert into S00T_DKTonKho (Nam, MaHang, MaKho, SoLuong, ThanhTien) values (2025, 'HH02', 'K2', 1, 10)")
         Open()
         Choose("radTonKhoDauKy")
-        Import("TonKho", "I4")
+        Import("TonKho", "I5")
         Assert.Contains("Lưu thành công", Assert.Single(Click(Find(Of Button)("btnSave"))))
         Dim stores = Query("select MaKho, TenKho_V, KhoMacDinh from S00T_DMKho order by MaKho")
         Assert.Equal({"K1:Kho một:0", "K2:Kho cũ:1"}, stores.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
-        Dim stock = Query("select Nam, MaHang, MaKho, SoLuong, ThanhTien from S00T_DKTonKho order by MaHang")
-        Assert.Equal({"2026:HH01:K1:10.000:150000.00", "2026:HH02:K2:5.500:99000.00"}, stock.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
+        Dim stock = Query("select Nam, MaHang, MaKho, SoLuong, ThanhTien from S00T_DKTonKho order by Nam, MaHang, MaKho")
+        Assert.Equal({"2025:HH02:K2:1.000:10.00", "2026:HH01:K1:10.000:150000.00", "2026:HH01:K2:4.000:60000.00", "2026:HH02:K2:5.500:99000.00"}, stock.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
     End Sub
 
     <Fact>
     Public Sub SavePrices_SetsTheChosenListForGoodsWithOnePriceRow()
-        Exec("insert into S00T_BangGia values ('HH01', 1, 2), ('HH02', 3, 4)")
+        Exec("insert into S00T_BangGia values ('HH01', 1, 2), ('HH02', 3, 4), ('1001', 5, 6)")
         Open()
         Choose("radBangGia")
         Find(Of sg_ComboTwoCol)("cboBangGia").aaValueCode = "BG01"
-        Import("BangGia", "D5")
+        Import("BangGia", "D6")
         Assert.Contains("Lưu thành công", Assert.Single(Click(Find(Of Button)("btnSave"))))
         Dim prices = Query("select MaHang, BG01, BG02 from S00T_BangGia order by MaHang")
-        Assert.Equal({"HH01:15000.00:2.00", "HH02:25000.00:4.00"}, prices.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
+        Assert.Equal({"1001:35000.00:6.00", "HH01:15000.00:2.00", "HH02:25000.00:4.00"}, prices.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
     End Sub
 
     <Fact>

@@ -10,7 +10,7 @@ Public MustInherit Class FormTest(Of T As {Form, New})
 
     ' Each test starts from empty tables (the seeded price lists stay); Open shows the form.
     Protected Sub New()
-        Exec("truncate S00T_HangHoa, S00T_NhomHang, S00T_KhachHang, S00T_NhomKH, S00T_BoPhan, S00T_DMKho, S00T_DKTonKho, S00T_BangGia, sys_FormatGrid")
+        Exec("truncate S00T_HangHoa, S00T_NhomHang, S00T_KhachHang, S00T_NhomKH, S00T_BoPhan, S00T_DMKho, S00T_DKTonKho, S00T_BangGia, sys_FormatGrid, S04T_HOADONBAN_INFO, S04T_HOADONBAN_INFO_tmp")
     End Sub
 
     Protected Sub Open()

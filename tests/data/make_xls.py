@@ -5,7 +5,8 @@ import os, xlwt
 
 sheets = {
     "BangGia": [["STT", "MaHang", "TenHang", "BangGia"],
-                [1, "HH01", "Hàng một", 15000], [2, "hh02", "Hàng hai", 25000], [3, "HH05", "Hàng năm", 55000]],
+                [1, "HH01", "Hàng một", 15000], [2, "hh02", "Hàng hai", 25000], [3, "HH05", "Hàng năm", 55000],
+                [4, 1001, "Hàng số", 35000]],
     "HangHoa": [["STT", "MaHang", "MaHang2", "TenHang_V", "TenHang_E", "DVT", "NhomHang", "TenNhomHang",
                  "SuDung", "TinhTonKho", "CachTinhGiaVon", "LoaiHH"],
                 [1, "HH01", "A01", "Hàng một", "Item one", "Cái", "N1", "Nhóm một", 1, 1, 1, 1],
@@ -15,11 +16,12 @@ sheets = {
                 [4, "HH03", "", "Hàng ba", "Item three", "Kg", "N0", "Nhóm có sẵn", 0, 0, 2, 2]],
     "KhachHang": [["STT", "MaKH", "TenKH_V", "TenKH_E", "DiaChi", "DienThoai", "MST", "Email", "Fax",
                    "NhanVien", "NguoiMua", "NguoiBan", "NhomKH", "TenNhomKH", "MaBoPhan", "TenBoPhan", "MoTa"],
-                  [1, "KH01", "Khách một", "Customer one", "Hà Nội", "0901", "111", "a@x.vn", "", 1, 1, 0, "NK1", "Nhóm khách", "BP1", "Kinh doanh", ""],
+                  [1, "KH01", "Khách một", "Customer one", "Hà Nội", "0901", "111", "a@x.vn", "", 1, 1, "", "NK1", "Nhóm khách", "BP1", "Kinh doanh", ""],
                   [2, "KH02", "Nhà cung cấp", "Supplier", "Huế", "0902", "222", "", "", 0, 0, 1, "NK1", "Nhóm khách", "BP2", "Kho", "ghi chú"]],
     "TonKho": [["STT", "Nam", "MaHang", "TenHang", "MaKho", "TenKho", "SoLuong", "ThanhTien", "MoTa"],
                [1, 2026, "HH01", "Hàng một", "K1", "Kho một", 10, 150000, ""],
-               [2, 2026, "HH02", "Hàng hai", "K2", "Kho hai", 5.5, 99000, "lẻ"]],
+               [2, 2026, "HH02", "Hàng hai", "K2", "Kho hai", 5.5, 99000, "lẻ"],
+               [3, 2026, "HH01", "Hàng một", "K2", "Kho hai", 4, 60000, ""]],
 }
 
 book = xlwt.Workbook(encoding="utf-8")
