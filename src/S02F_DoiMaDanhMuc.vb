@@ -128,7 +128,7 @@ Public Class S02F_DoiMaDanhMuc
 
     End Sub
 
-    Private Sub FrmDoiMaDM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub S02F_DoiMaDanhMuc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         setupform()
     End Sub
     Private Sub btnF4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnF4.Click
@@ -241,12 +241,12 @@ Public Class S02F_DoiMaDanhMuc
             Cursor = Cursors.WaitCursor
             Dim i As Integer
 
-            Dim tablein As New DataTable
-            Dim tablein2 As New DataTable
+            Dim dtHoaDonBan As New DataTable
+            Dim dtPhieuTraHang As New DataTable
             ' Both header tables are read in full before the transaction opens. The per-row
             ' updates below therefore use the ID1 values as they were before any rename.
-            tablein = obj.ExecQuery_ReturnTable("Select * from S04T_HOADONBAN_INFO")
-            tablein2 = obj.ExecQuery_ReturnTable("Select * from S04T_PhieuTraHangKH_INFO")
+            dtHoaDonBan = obj.ExecQuery_ReturnTable("Select * from S04T_HOADONBAN_INFO")
+            dtPhieuTraHang = obj.ExecQuery_ReturnTable("Select * from S04T_PhieuTraHangKH_INFO")
 
 
             obj.BeginTransaction()
@@ -263,21 +263,21 @@ Public Class S02F_DoiMaDanhMuc
                 ' Each header row gets its own update, matched on ID1 plus the old code and area.
                 ' Rows of other tables match nothing. For example, 3 changed tables and 200
                 ' invoice headers give 600 invoice updates.
-                For Each rows_row2 As DataRow In tablein.Rows
+                For Each drHoaDon As DataRow In dtHoaDonBan.Rows
                     obj.Add_NewCommand("Update S04T_HOADONBAN_INFO set MaBan = @MaMoi where MaBan = @MaCu and MaKV = @MaKV and ID1 = @ID1")
                     obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
                     obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaBan"))
                     obj.Add_MyParametersCommand("@MaKV", SqlDbType.VarChar, dtData.Rows(i).Item("MaKV"))
-                    obj.Add_MyParametersCommand("@ID1", SqlDbType.VarChar, rows_row2("ID1"))
+                    obj.Add_MyParametersCommand("@ID1", SqlDbType.VarChar, drHoaDon("ID1"))
                     obj.ExecCommand_NoReturn(obj.Get_NewCommand())
                 Next
 
-                For Each rows_row As DataRow In tablein2.Rows
+                For Each drPhieuTraHang As DataRow In dtPhieuTraHang.Rows
                     obj.Add_NewCommand("Update S04T_PhieuTraHangKH_INFO set MaBan = @MaMoi where MaBan = @MaCu and MaKV = @MaKV and ID1 = @ID1")
                     obj.Add_MyParametersCommand("@MaMoi", SqlDbType.VarChar, dtData.Rows(i).Item("MaMoi"))
                     obj.Add_MyParametersCommand("@MaCu", SqlDbType.VarChar, dtData.Rows(i).Item("MaBan"))
                     obj.Add_MyParametersCommand("@MaKV", SqlDbType.VarChar, dtData.Rows(i).Item("MaKV"))
-                    obj.Add_MyParametersCommand("@ID1", SqlDbType.VarChar, rows_row("ID1"))
+                    obj.Add_MyParametersCommand("@ID1", SqlDbType.VarChar, drPhieuTraHang("ID1"))
                     obj.ExecCommand_NoReturn(obj.Get_NewCommand())
                 Next
             Next
@@ -469,7 +469,7 @@ Public Class S02F_DoiMaDanhMuc
     Private Sub btnESC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnESC.Click
         Me.Close()
     End Sub
-    Private Sub radMonAn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radHangHoa.Click
+    Private Sub radHangHoa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radHangHoa.Click
         If radHangHoa.Checked = False Then Exit Sub
         ' Nothing happens until the form load has filled the goods list once.
         If isLoadHangHoa = False Then Exit Sub
@@ -480,7 +480,7 @@ Public Class S02F_DoiMaDanhMuc
         formatgrid()
         g.Redraw = True
     End Sub
-    Private Sub radNVL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radKhachHang.Click
+    Private Sub radKhachHang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radKhachHang.Click
         If radKhachHang.Checked = False Then Exit Sub
         isLoadKhachHang = True
         dtData = GetDataKhachHang()
@@ -500,15 +500,14 @@ Public Class S02F_DoiMaDanhMuc
         g.Redraw = True
     End Sub
     Private Sub btnKiemTra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKiemTra.Click
-        Dim stntmp As CellStyle = g.Styles.Add("st")
-        stntmp.BackColor = Color.Orange
+        Dim csDoiMa As CellStyle = g.Styles.Add("st")
+        csDoiMa.BackColor = Color.Orange
 
         'add new cell style for cell existed in other rows.
-        Dim stntmp1 As CellStyle = g.Styles.Add("st1")
-        stntmp1.BackColor = Color.Red
+        Dim csTrungMa As CellStyle = g.Styles.Add("st1")
+        csTrungMa.BackColor = Color.Red
 
         Dim csTmp As CellStyle
-        Dim chie As Integer = -1
         ' Each list compares the new code with its own code column; only the goods list has DoiMa.
         Dim colMa As String = "MaHang"
         If radKhachHang.Checked Then colMa = "MaKH"
@@ -516,8 +515,8 @@ Public Class S02F_DoiMaDanhMuc
 
         For i As Integer = g.Rows.Fixed To g.Rows.Count - 1
             If g(i, "MaMoi") <> g(i, colMa) Then
-                g.SetCellStyle(i, g.Cols("MaMoi").Index, stntmp)
-                g.SetCellStyle(i, g.Cols(colMa).Index, stntmp)
+                g.SetCellStyle(i, g.Cols("MaMoi").Index, csDoiMa)
+                g.SetCellStyle(i, g.Cols(colMa).Index, csDoiMa)
                 ' Writing DoiMa through the bound grid puts the flag into dtData. btnF4_Click
                 ' counts those flags.
                 If dtData.Columns.Contains("DoiMa") Then g(i, "DoiMa") = True
@@ -543,10 +542,9 @@ Public Class S02F_DoiMaDanhMuc
                     ' Grid rows follow the view, which the search filters and a sort reorders, so
                     ' the group's rows are found in the grid itself.
                     If g(x, "MaMoi") <> g(i, "MaMoi") Then Continue For
-                    chie = x
 
-                    g.SetCellStyle(chie, g.Cols("MaMoi").Index, stntmp1)
-                    g.SetCellStyle(chie, g.Cols(colMa).Index, stntmp1)
+                    g.SetCellStyle(x, g.Cols("MaMoi").Index, csTrungMa)
+                    g.SetCellStyle(x, g.Cols(colMa).Index, csTrungMa)
 
                 Next
             End If
