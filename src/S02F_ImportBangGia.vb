@@ -6,8 +6,6 @@ Public Class S02F_ImportBangGia
 
 #Region "Khai báo biến"
     Private dtItem As DataTable
-    Private dtGroup As DataTable
-    Private dtDish As DataTable
     Private dtCol As DataTable
     Private dtPrice As DataTable
     Private strUser As String
@@ -49,7 +47,6 @@ Public Class S02F_ImportBangGia
             openfile.Filter = "File Excel Excel|*.xls"
             openfile.DefaultExt = "xls"
             openfile.RestoreDirectory = True
-            Dim path As String = ""
             If (openfile.ShowDialog() = DialogResult.OK) Then
                 txtLocation.aaText = openfile.FileName
             End If

@@ -161,7 +161,6 @@ Public Class S02F_ImportData
             ofdImport.Filter = "File Excel Excel|*.xls"
             ofdImport.DefaultExt = "xls"
             ofdImport.RestoreDirectory = True
-            Dim strPath As String = ""
             If ofdImport.ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtDuongDan.aaText = ofdImport.FileName
             End If
@@ -228,7 +227,6 @@ Public Class S02F_ImportData
             Dim xlsApp As New Excel.Application
             Dim strViTriB, strViTriE As String
             strViTriB = "" : strViTriE = ""
-            Dim TypeImport As Integer = 0
             If cboSheet.aaValueCode.ToString.Trim.Length = 0 Then
                 MessageBox.Show("Bạn chưa chọn sheet Excel cần import.", "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -287,7 +285,6 @@ Public Class S02F_ImportData
             Dim dtNewKH As New DataTable
             Dim dtNewBoPhan As New DataTable
             Dim dtNewKho As New DataTable
-            Dim dtNewBangGia As New DataTable
             Dim i, j, k, m, n, o, p As Integer
 
             If radHangHoa.Checked Then
@@ -417,18 +414,15 @@ Public Class S02F_ImportData
 
             ElseIf radBangGia.Checked Then
 
-                dtNewBangGia = dtTam.Copy
-                Dim rowIndex As Integer = -1
                 Dim arr() As DataRow
                 For k = 0 To dtTam.Rows.Count - 1
                     arr = dtItem.Select("MaHang = '" & dtTam.Rows(k)("MaHang") & "'")
                     ' A price is written only when exactly one price row matches the product.
                     ' Products with no price row get none created.
                     If arr.Length = 1 Then
-                        rowIndex = dtItem.Rows.IndexOf(arr(0))
                         ' The selected price list code is used as the column name, so every code
                         ' in S00T_DMBangGia has to exist as a column of S00T_BangGia.
-                        dtItem.Rows(rowIndex).Item(cboBangGia.aaValueCode) = dtTam.Rows(k)("BangGia")
+                        arr(0).Item(cboBangGia.aaValueCode) = dtTam.Rows(k)("BangGia")
                     End If
                 Next
 
